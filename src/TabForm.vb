@@ -414,17 +414,17 @@ Public Class TabForm
     End Sub
     Private Sub TextAction_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextAction.LostFocus
         Try
-            If m_form.m_Action = TextAction.Text Then Exit Sub
-            m_kernel.PushUndoModifyObject(m_objwrp, False)
             ' The prefix is put back in front of the user's text, so the box edits only the part
             ' after it.
+            Dim action As String = TextAction.Text
             If m_form.m_actionType = ActionTypeEnum.amt_javascript Then
-                m_form.m_Action = "javascript:" & TextAction.Text
+                action = "javascript:" & TextAction.Text
             ElseIf m_form.m_actionType = ActionTypeEnum.amt_email Then
-                m_form.m_Action = "mailto:" & TextAction.Text
-            Else
-                m_form.m_Action = TextAction.Text
+                action = "mailto:" & TextAction.Text
             End If
+            If m_form.m_Action = action Then Exit Sub
+            m_kernel.PushUndoModifyObject(m_objwrp, False)
+            m_form.m_Action = action
             ValidateObjForm()
         Catch
         End Try

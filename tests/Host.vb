@@ -30,3 +30,28 @@ Friend Module Host
         Return fio
     End Function
 End Module
+
+Friend Module TabHost
+    ' The form's tab as the host shows it: in a TabPage of a shown window, a new tab control each time.
+    Function ShowTab(ByVal form As OBJForm) As TabForm
+        KernelManageObject.CLMManageObject.m_tabelems.Clear()
+        Dim window As New Form, tabs As New TabControl With {.Dock = DockStyle.Fill}, page As New TabPage
+        tabs.TabPages.Add(page)
+        window.Controls.Add(tabs)
+        form.ShowTabElement(page)
+        window.Show()
+        Return CType(page.Controls(0), TabForm)
+    End Function
+
+    Sub Key(ByVal control As Control, ByVal pressed As Keys)
+        Raise(control, "OnKeyUp", New KeyEventArgs(pressed))
+    End Sub
+
+    Sub Leave(ByVal control As Control)
+        Raise(control, "OnLostFocus", EventArgs.Empty)
+    End Sub
+
+    Private Sub Raise(ByVal control As Control, ByVal method As String, ByVal args As EventArgs)
+        GetType(Control).InvokeMember(method, Reflection.BindingFlags.InvokeMethod Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, control, {args})
+    End Sub
+End Module
