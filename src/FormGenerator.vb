@@ -165,8 +165,7 @@ Public Class FormGenerator
         m_kernel.PushUndoModifyObject(m_form.m_objectwrp, False)
         m_form.m_Action = "./reception.php"
         m_form.m_actionType = 2
-        m_tabform.RadioURL.Checked = True
-        m_tabform.TextAction.Text = m_form.m_Action
+        m_tabform.Reset(m_form, m_form.m_objectwrp)
 
         Me.Dispose()
 

@@ -55,3 +55,44 @@ Friend Module TabHost
         GetType(Control).InvokeMember(method, Reflection.BindingFlags.InvokeMethod Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, control, {args})
     End Sub
 End Module
+
+Friend Module DialogHost
+    ' Answers the modal dialogs that the code opens: one step a tick, each step may open the next dialog.
+    Sub Answer(ByVal ParamArray steps As Action())
+        If steps.Length = 0 Then Return
+        Dim timer As New Timer With {.Interval = 400}
+        AddHandler timer.Tick, Sub()
+                                   timer.Stop()
+                                   Answer(steps.Skip(1).ToArray())
+                                   steps(0)()
+                               End Sub
+        timer.Start()
+    End Sub
+
+    Function Opened(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().Last()
+    End Function
+
+    ' Answers the save dialog as a user does: the path in its file name box, then its Save button.
+    Sub SaveAs(ByVal path As String)
+        Dim all = Descendants(Opened(Of Form)())
+        all.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+        all.OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
+    End Sub
+
+    Sub Click(ByVal caption As String)
+        Descendants(Opened(Of Form)()).OfType(Of Button).First(Function(b) b.Text = caption).PerformClick()
+    End Sub
+
+    Private Function Descendants(ByVal parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Descendants(c)))
+    End Function
+
+    ' Closes the message box opened last and returns its text.
+    Function CloseMessage() As String
+        Dim box = Opened(Of Form)()
+        Dim text = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)
+        box.DialogResult = DialogResult.OK
+        Return text
+    End Function
+End Module
