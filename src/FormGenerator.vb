@@ -167,7 +167,7 @@ Public Class FormGenerator
         m_form.m_actionType = 2
         m_tabform.Reset(m_form, m_form.m_objectwrp)
 
-        Me.Dispose()
+        Me.Close()
 
     End Sub
 
