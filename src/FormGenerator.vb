@@ -138,6 +138,7 @@ Public Class FormGenerator
         Print(l, "    $strHeader .= ""Content-type: text/html; charset=utf-8\n"";" & vbCrLf)
         Print(l, "    $strHeader .= ""Content-Transfer-Encoding: 7bit\n\n"";" & vbCrLf)
         Print(l, BuildBody() & vbCrLf)
+        Print(l, "    $strHeader .= ""--"" . $strSid . ""--\n"";" & vbCrLf)
         ' The whole MIME message is built in $strHeader, so the body argument is null.
         Print(l, "    mail(""" & Me.txtEmail.Text & """, """ & SQLIfy(txtSubject.Text) & """, null, $strHeader);" & vbCrLf)
 
@@ -146,9 +147,13 @@ Public Class FormGenerator
         m_kernel.GetExportName(txtConfirmation.Text, ExportName)
 
         RelativePath = m_kernel.FileToRelatifPathWeb(ExportName)
+        ' A page under the web folder is reached from the reception page's folder: one "../" for
+        ' each of its subfolders.
+        If RelativePath <> ExportName Then
+            RelativePath = String.Concat(Enumerable.Repeat("../", m_kernel.FileToRelatifPathWeb(saveFileDialog.FileName).Split("/"c).Length - 1)) & RelativePath
+        End If
 
-        ' After mailing, the visitor is sent to the confirmation page's path relative to the web
-        ' folder.
+        ' After mailing, the visitor is sent to the confirmation page.
         Print(l, "    header(""Location: " & RelativePath & """);" & vbCrLf)
         Print(l, "    exit;" & vbCrLf)
 
@@ -163,7 +168,7 @@ Public Class FormGenerator
         ' The undo entry is recorded before the form's action is changed, so the change can be
         ' undone.
         m_kernel.PushUndoModifyObject(m_form.m_objectwrp, False)
-        m_form.m_Action = "./reception.php"
+        m_form.m_Action = "./" & m_kernel.FileToRelatifPathWeb(saveFileDialog.FileName)
         m_form.m_actionType = 2
         m_tabform.Reset(m_form, m_form.m_objectwrp)
 
@@ -188,7 +193,7 @@ Public Class FormGenerator
             If obj.dllname = "LMFFIELD.DLL" Then
                 curobj = manager.GetManageObjectFromName(m_kernel, o_name)
 
-                If curobj.m_OwnerForm = m_form.ObjectName Then
+                If Not curobj Is Nothing AndAlso curobj.m_OwnerForm = m_form.ObjectName Then
                     ' Submit controls carry no user data and are left out of the message.
                     If curobj.m_type = LMFField.OBJFField.EFormType.eSubmitParams Or curobj.m_type = LMFField.OBJFField.EFormType.eSubmitPOP Then
                         Continue For
@@ -226,13 +231,15 @@ Public Class FormGenerator
     End Function
 
     ''' <summary>
-    ''' Escapes text for the generated PHP: each ' becomes \' and each " is doubled, e.g. It's "ok"
-    ''' becomes It\'s ""ok"".
+    ''' Escapes text for the generated PHP's double-quoted strings: each \ is doubled, each ' becomes
+    ''' \' and " and $ get a backslash, e.g. It's "ok" becomes It\'s \"ok\".
     ''' </summary>
     Private Function SQLIfy(ByVal src As String) As String
 
+        src = src.Replace("\", "\\")
         src = src.Replace("'", "\'")
-        src = src.Replace("""", """""")
+        src = src.Replace("""", "\""")
+        src = src.Replace("$", "\$")
         Return src
 
     End Function

@@ -342,11 +342,11 @@ Public Class OBJForm
             Case 0  'Dataform
                 fio.WriteString("<form method=post id='" & ObjectName & "' name='" & ObjectName & "' action='https://webservices.formrelay.example/send-form/dataformV6' " & events & ">")
             Case 1  'mailto
-                fio.WriteString("<form method=post id='" & ObjectName & "' name='" & ObjectName & "' enctype='text/plain' action='" & m_Action & "' " & events & ">")
+                fio.WriteString("<form method=post id='" & ObjectName & "' name='" & ObjectName & "' enctype='text/plain' action='" & System.Net.WebUtility.HtmlEncode(m_Action) & "' " & events & ">")
             Case 2  'script
-                fio.WriteString("<form method=post id='" & ObjectName & "' name='" & ObjectName & "' enctype='multipart/form-data' action='" & m_Action & "' " & events & ">")
+                fio.WriteString("<form method=post id='" & ObjectName & "' name='" & ObjectName & "' enctype='multipart/form-data' action='" & System.Net.WebUtility.HtmlEncode(m_Action) & "' " & events & ">")
             Case 3  'javascript:
-                fio.WriteString("<form method=post id='" & ObjectName & "' name='" & ObjectName & "' enctype='multipart/form-data' action='" & m_Action & "' " & events & ">")
+                fio.WriteString("<form method=post id='" & ObjectName & "' name='" & ObjectName & "' enctype='multipart/form-data' action='" & System.Net.WebUtility.HtmlEncode(m_Action) & "' " & events & ">")
         End Select
 
         Dim list_objnames() As String
@@ -381,9 +381,9 @@ Public Class OBJForm
             fio.WriteString("<input type='hidden' name='lmcheck' value='0'>")
             fio.WriteString("<input type='hidden' name='lmserialwc' value=''>")
             fio.WriteString("<input type='hidden' name='lmto' value=''>")
-            fio.WriteString("<input type='hidden' name='lmfrom' value='" & Me.m_from & "'>")
-            fio.WriteString("<input type='hidden' name='lmsubject' value='" & Me.m_subject & "'>")
-            fio.WriteString("<input type='hidden' name='lmadr' value='" & Me.m_urlback & "'>")
+            fio.WriteString("<input type='hidden' name='lmfrom' value='" & System.Net.WebUtility.HtmlEncode(Me.m_from) & "'>")
+            fio.WriteString("<input type='hidden' name='lmsubject' value='" & System.Net.WebUtility.HtmlEncode(Me.m_subject) & "'>")
+            fio.WriteString("<input type='hidden' name='lmadr' value='" & System.Net.WebUtility.HtmlEncode(Me.m_urlback) & "'>")
             fio.WriteString("<input type='hidden' name='lmserial' value=''>")
             fio.WriteString("<input type='hidden' name='lmserialemail' value=''>")
 

@@ -150,7 +150,7 @@ Public Class TabForm
                 LabelJavascript.Visible = False
                 LabelURL.Visible = False
                 Dim pos = InStr(m_form.m_Action, "mailto:")
-                TextAction.Text = Mid(m_form.m_Action, pos + 7)
+                TextAction.Text = If(pos = 0, m_form.m_Action, Mid(m_form.m_Action, pos + 7))
                 Panel2.Visible = True
                 panDALSATIX.Visible = False
             Case ActionTypeEnum.amt_url
@@ -168,9 +168,9 @@ Public Class TabForm
                 LabelJavascript.Visible = True
                 LabelURL.Visible = False
                 ' 11 is the length of "javascript:". The box shows only the script after the
-                ' prefix.
+                ' prefix, or the whole action when it has none.
                 Dim pos = InStr(m_form.m_Action, "javascript:")
-                TextAction.Text = Mid(m_form.m_Action, pos + 11)
+                TextAction.Text = If(pos = 0, m_form.m_Action, Mid(m_form.m_Action, pos + 11))
                 Panel2.Visible = True
                 panDALSATIX.Visible = False
         End Select
@@ -400,10 +400,10 @@ Public Class TabForm
             'restore action
             If m_form.m_actionType = ActionTypeEnum.amt_javascript Then
                 Dim pos = InStr(m_form.m_Action, "javascript:")
-                TextAction.Text = Mid(m_form.m_Action, pos + 11)
+                TextAction.Text = If(pos = 0, m_form.m_Action, Mid(m_form.m_Action, pos + 11))
             ElseIf m_form.m_actionType = ActionTypeEnum.amt_email Then
                 Dim pos = InStr(m_form.m_Action, "mailto:")
-                TextAction.Text = Mid(m_form.m_Action, pos + 7)
+                TextAction.Text = If(pos = 0, m_form.m_Action, Mid(m_form.m_Action, pos + 7))
             Else
                 TextAction.Text = m_form.m_Action
             End If
@@ -436,6 +436,7 @@ Public Class TabForm
         Dim formGenerator As New FormGenerator(m_kernel, m_form, Me)
         ' Modal. This panel is passed in, so the generator can act on it while open.
         formGenerator.ShowDialog()
+        formGenerator.Dispose()
 
     End Sub
 

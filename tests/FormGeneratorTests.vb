@@ -18,9 +18,10 @@ Public Class FormGeneratorTests
         AddField(kernel, "Send", OBJFField.EFormType.eSubmitParams, "Form1")
         AddField(kernel, "Other", OBJFField.EFormType.eText, "Form2")
         Dim tab = ShowTab(form)
-        Dim page = Path.Combine(kernel.WebPath, "reception.php")
+        Dim page = Path.Combine(kernel.WebPath, "sub", "mail.php")
+        Directory.CreateDirectory(Path.GetDirectoryName(page))
         Answer(Sub()
-                   Opened(Of FormGenerator).txtSubject.Text = "It's ""new"""
+                   Opened(Of FormGenerator).txtSubject.Text = "It's ""new"" at $5"
                    Opened(Of FormGenerator).butConfirmPage.PerformClick()
                End Sub,
                Sub()
@@ -36,16 +37,16 @@ Public Class FormGeneratorTests
                           "    $strHeader .= ""name"" . "" = "" . htmlspecialchars((string)$_POST[""name""], ENT_QUOTES, 'UTF-8') . ""<BR>"";",
                           "    $strHeader .= ""cv"" . "" =     (see attachment)<BR>"";",
                           "    if($_FILES[""cv""][""name""] != """")",
-                          "    mail(""recipient@mail.example"", ""It\'s """"new"""""", null, $strHeader);",
-                          "    header(""Location: thanks.html"");"}
+                          "    mail(""recipient@mail.example"", ""It\'s \""new\"" at \$5"", null, $strHeader);",
+                          "    header(""Location: ../thanks.html"");"}
             Assert.Contains(line, php)
         Next
         Assert.DoesNotContain("other", php)
-        Assert.Equal("./reception.php", form.m_Action)
+        Assert.Equal("./sub/mail.php", form.m_Action)
         Assert.Equal(2, form.m_actionType)
         Assert.Single(kernel.UndoSteps)
         Assert.True(tab.RadioURL.Checked)
-        Assert.Equal("./reception.php", tab.TextAction.Text)
+        Assert.Equal("./sub/mail.php", tab.TextAction.Text)
     End Sub
 
     <Fact>
@@ -53,6 +54,7 @@ Public Class FormGeneratorTests
         Dim form = NewForm(kernel, "Form1")
         AddField(kernel, "Name", OBJFField.EFormType.eText, "Form1")
         AddField(kernel, "Send", OBJFField.EFormType.eSubmitParams, "Form2")
+        kernel.AddObject(New CLMObject(kernel, "Lost", "LMFFIELD.DLL"), Nothing)
         Dim page = Path.Combine(kernel.WebPath, "reception.php")
         Answer(Sub() Opened(Of FormGenerator).butUrlConfirmation.PerformClick(),
                Sub()
@@ -65,6 +67,7 @@ Public Class FormGeneratorTests
         Dim php = File.ReadAllText(page)
         Assert.DoesNotContain("recaptcha", php)
         Assert.Contains("    header(""Location: https://site.example/thanks"");", php)
+        Assert.Equal("./reception.php", form.m_Action)
     End Sub
 
     <Fact>

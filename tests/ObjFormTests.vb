@@ -81,7 +81,7 @@ Public Class ObjFormTests
     Public Sub PublishWritesTheRelayFormWithItsOwnPublishedFields()
         Dim kernel As New CLMKernel
         Dim form = NewForm(kernel, "Form1")
-        form.m_to = "a@b" : form.m_subject = "Hi" : form.m_urlback = "ok.html"
+        form.m_to = "a@b" : form.m_subject = "It's" : form.m_urlback = "ok.html"
         AddField(kernel, "Name", OBJFField.EFormType.eText, "Form1")
         AddField(kernel, "Other", OBJFField.EFormType.eText, "Form2")
         AddField(kernel, "Hidden", OBJFField.EFormType.eText, "Form1").m_objectwrp.PublishOnInternet = False
@@ -98,7 +98,7 @@ Public Class ObjFormTests
                       "<input type='hidden' name='lmserialwc' value=''>",
                       "<input type='hidden' name='lmto' value=''>",
                       "<input type='hidden' name='lmfrom' value='DATAFORM@formrelay.example'>",
-                      "<input type='hidden' name='lmsubject' value='Hi'>",
+                      "<input type='hidden' name='lmsubject' value='It&#39;s'>",
                       "<input type='hidden' name='lmadr' value='ok.html'>",
                       "<input type='hidden' name='lmserial' value=''>",
                       "<input type='hidden' name='lmserialemail' value=''>",
@@ -114,7 +114,7 @@ Public Class ObjFormTests
     <Theory>
     <InlineData(1, "mailto:a@b", "enctype='text/plain' action='mailto:a@b'")>
     <InlineData(2, "send.php", "enctype='multipart/form-data' action='send.php'")>
-    <InlineData(3, "javascript:go()", "enctype='multipart/form-data' action='javascript:go()'")>
+    <InlineData(3, "javascript:go('x')", "enctype='multipart/form-data' action='javascript:go(&#39;x&#39;)'")>
     Public Sub PublishOtherActionTypesPostToTheActionWithoutRelayInputs(ByVal type As Integer, ByVal action As String, ByVal attributes As String)
         Dim form = NewForm(New CLMKernel, "Form1")
         form.m_actionType = type : form.m_Action = action

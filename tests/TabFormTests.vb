@@ -54,6 +54,19 @@ Public Class TabFormTests
         Assert.Equal("new", tab.TextAction.Text)
     End Sub
 
+    <Theory>
+    <InlineData(1)>
+    <InlineData(3)>
+    Public Sub AnActionWithoutItsPrefixIsShownWhole(ByVal type As Integer)
+        Dim form = NewForm(New CLMKernel, "Form1")
+        form.m_actionType = type : form.m_Action = "http://site.example/send"
+        Dim tab = ShowTab(form)
+        Assert.Equal("http://site.example/send", tab.TextAction.Text)
+        tab.TextAction.Text = "edit"
+        Key(tab.TextAction, Keys.Escape)
+        Assert.Equal("http://site.example/send", tab.TextAction.Text)
+    End Sub
+
     <Fact>
     Public Sub ChecksReportAnEmptyActionAloneAndEachEmptyRelayFieldOnItsOwnLine()
         Dim form = NewForm(New CLMKernel, "Form1")
