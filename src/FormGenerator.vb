@@ -144,13 +144,15 @@ Public Class FormGenerator
 
         Dim RelativePath As String
         Dim ExportName As String
+        ' The reception page's path relative to the web folder, with "/".
+        Dim ReceptionPath As String = m_kernel.FileToRelatifPathWeb(saveFileDialog.FileName)
         m_kernel.GetExportName(txtConfirmation.Text, ExportName)
 
         RelativePath = m_kernel.FileToRelatifPathWeb(ExportName)
         ' A page under the web folder is reached from the reception page's folder: one "../" for
         ' each of its subfolders.
         If RelativePath <> ExportName Then
-            RelativePath = String.Concat(Enumerable.Repeat("../", m_kernel.FileToRelatifPathWeb(saveFileDialog.FileName).Split("/"c).Length - 1)) & RelativePath
+            RelativePath = String.Concat(Enumerable.Repeat("../", ReceptionPath.Split("/"c).Length - 1)) & RelativePath
         End If
 
         ' After mailing, the visitor is sent to the confirmation page.
@@ -168,7 +170,7 @@ Public Class FormGenerator
         ' The undo entry is recorded before the form's action is changed, so the change can be
         ' undone.
         m_kernel.PushUndoModifyObject(m_form.m_objectwrp, False)
-        m_form.m_Action = "./" & m_kernel.FileToRelatifPathWeb(saveFileDialog.FileName)
+        m_form.m_Action = "./" & ReceptionPath
         m_form.m_actionType = 2
         m_tabform.Reset(m_form, m_form.m_objectwrp)
 
