@@ -1,4 +1,5 @@
 Imports LMHypKernelWrp11
+Imports LMHypKernelWrp11.CLM.HypKernel
 Imports LMFField
 Imports LMWebCreatorKernelRes11
 Public Class FormGenerator
@@ -171,7 +172,7 @@ Public Class FormGenerator
         ' undone.
         m_kernel.PushUndoModifyObject(m_form.m_objectwrp, False)
         m_form.m_Action = "./" & ReceptionPath
-        m_form.m_actionType = 2
+        m_form.m_actionType = ActionTypeEnum.amt_url
         m_tabform.Reset(m_form, m_form.m_objectwrp)
 
         Me.Close()

@@ -9,6 +9,7 @@ Imports System.Windows.Forms
 Imports LMFField
 Imports LMWebCreatorKernelRes11
 Imports LMHypKernelWrp11
+Imports LMHypKernelWrp11.CLM.HypKernel
 Imports KernManage
 Imports KernelManageObject
 Imports KernFileIO
@@ -138,11 +139,11 @@ Public Class OBJForm
 
             If m_kernel.GetCurPageVersion < m_kernel.VersionStringToDouble("7.0.0.5") Then
                 If m_Action.ToLower.StartsWith("mailto:") Then
-                    m_actionType = 1
+                    m_actionType = ActionTypeEnum.amt_email
                 ElseIf m_Action.ToLower.StartsWith("javascript:") Then
-                    m_actionType = 3
+                    m_actionType = ActionTypeEnum.amt_javascript
                 Else
-                    m_actionType = 2
+                    m_actionType = ActionTypeEnum.amt_url
                 End If
             End If
         Catch
@@ -339,13 +340,13 @@ Public Class OBJForm
         events = "onsubmit=FireEvent('" & Me.ObjectName & "','_OnSubmit') onreset=FireEvent('" & Me.ObjectName & "','_OnReset')"
 
         Select Case Me.m_actionType
-            Case 0  'Dataform
+            Case ActionTypeEnum.amt_dalsatix  'Dataform
                 fio.WriteString("<form method=post id='" & ObjectName & "' name='" & ObjectName & "' action='https://webservices.formrelay.example/send-form/dataformV6' " & events & ">")
-            Case 1  'mailto
+            Case ActionTypeEnum.amt_email  'mailto
                 fio.WriteString("<form method=post id='" & ObjectName & "' name='" & ObjectName & "' enctype='text/plain' action='" & System.Net.WebUtility.HtmlEncode(m_Action) & "' " & events & ">")
-            Case 2  'script
+            Case ActionTypeEnum.amt_url  'script
                 fio.WriteString("<form method=post id='" & ObjectName & "' name='" & ObjectName & "' enctype='multipart/form-data' action='" & System.Net.WebUtility.HtmlEncode(m_Action) & "' " & events & ">")
-            Case 3  'javascript:
+            Case ActionTypeEnum.amt_javascript  'javascript:
                 fio.WriteString("<form method=post id='" & ObjectName & "' name='" & ObjectName & "' enctype='multipart/form-data' action='" & System.Net.WebUtility.HtmlEncode(m_Action) & "' " & events & ">")
         End Select
 
@@ -377,7 +378,7 @@ Public Class OBJForm
             End If
         Next
 
-        If Me.m_actionType = 0 Then
+        If Me.m_actionType = ActionTypeEnum.amt_dalsatix Then
             fio.WriteString("<input type='hidden' name='lmcheck' value='0'>")
             fio.WriteString("<input type='hidden' name='lmserialwc' value=''>")
             fio.WriteString("<input type='hidden' name='lmto' value=''>")
