@@ -89,7 +89,6 @@ Public Class FormGenerator
 
         Print(l, "<?php" & vbCrLf)
 
-        Dim objname As String = m_form.ObjectName
         Dim formobjects As String()
         Dim CurField As LMFField.OBJFField = Nothing
         m_kernel.GetListObjectName(formobjects)
@@ -183,7 +182,6 @@ Public Class FormGenerator
     Private Function BuildBody() As String
 
         Dim manager As New KernManage.CKernelManage
-        Dim objname As String = m_form.ObjectName
         Dim formobjects As String()
         Dim obj As LMHypKernelWrp11.CLMObject
         Dim curobj As LMFField.OBJFField
