@@ -120,7 +120,7 @@ Public Class FormGenerator
             Print(l, "                                    $_POST[""recaptcha_challenge_field""]," & vbCrLf)
             Print(l, "                                    $_POST[""recaptcha_response_field""]);" & vbCrLf)
             Print(l, "    if (!$resp->is_valid) {" & vbCrLf)
-            Print(l, "        echo ""<script type='text/javascript'>alert('" & SQLIfy(txtErrorMsg.Text) & "');window.history.back();</script>"";" & vbCrLf)
+            Print(l, "        echo ""<script type='text/javascript'>alert('" & EscapeForPhpString(txtErrorMsg.Text) & "');window.history.back();</script>"";" & vbCrLf)
             Print(l, "        exit;" & vbCrLf)
             Print(l, "    }" & vbCrLf & vbCrLf)
         End If
@@ -140,7 +140,7 @@ Public Class FormGenerator
         Print(l, BuildBody() & vbCrLf)
         Print(l, "    $strHeader .= ""--"" . $strSid . ""--\n"";" & vbCrLf)
         ' The whole MIME message is built in $strHeader, so the body argument is null.
-        Print(l, "    mail(""" & Me.txtEmail.Text & """, """ & SQLIfy(txtSubject.Text) & """, null, $strHeader);" & vbCrLf)
+        Print(l, "    mail(""" & Me.txtEmail.Text & """, """ & EscapeForPhpString(txtSubject.Text) & """, null, $strHeader);" & vbCrLf)
 
         Dim RelativePath As String
         Dim ExportName As String
@@ -235,7 +235,7 @@ Public Class FormGenerator
     ''' Escapes text for the generated PHP's double-quoted strings: each \ is doubled, each ' becomes
     ''' \' and " and $ get a backslash, e.g. It's "ok" becomes It\'s \"ok\".
     ''' </summary>
-    Private Function SQLIfy(ByVal src As String) As String
+    Private Function EscapeForPhpString(ByVal src As String) As String
 
         src = src.Replace("\", "\\")
         src = src.Replace("'", "\'")
