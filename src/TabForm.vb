@@ -44,7 +44,7 @@ Public Class TabForm
     ''' before "[". For "abc, [x]", "[" is at 6, so value is "abc" and associate is "x". This needs
     ''' at least two characters before "[" and a closing "]", or Mid gets a negative length.
     ''' </summary>
-    Private Sub GetValueAndAssValueFormString(str As String, ByRef value As String, ByRef associate As String)
+    Private Sub GetValueAndAssociateFromString(str As String, ByRef value As String, ByRef associate As String)
         Dim pos As Integer
         Dim posjustend As Integer
         value = str
