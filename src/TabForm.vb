@@ -149,8 +149,7 @@ Public Class TabForm
                 LabelEmail.Visible = True
                 LabelJavascript.Visible = False
                 LabelURL.Visible = False
-                Dim pos = InStr(m_form.m_Action, "mailto:")
-                TextAction.Text = If(pos = 0, m_form.m_Action, Mid(m_form.m_Action, pos + 7))
+                TextAction.Text = ActionWithoutPrefix("mailto:")
                 Panel2.Visible = True
                 panDALSATIX.Visible = False
             Case ActionTypeEnum.amt_url
@@ -167,15 +166,20 @@ Public Class TabForm
                 LabelEmail.Visible = False
                 LabelJavascript.Visible = True
                 LabelURL.Visible = False
-                ' 11 is the length of "javascript:". The box shows only the script after the
-                ' prefix, or the whole action when it has none.
-                Dim pos = InStr(m_form.m_Action, "javascript:")
-                TextAction.Text = If(pos = 0, m_form.m_Action, Mid(m_form.m_Action, pos + 11))
+                TextAction.Text = ActionWithoutPrefix("javascript:")
                 Panel2.Visible = True
                 panDALSATIX.Visible = False
         End Select
 
     End Sub
+
+    ''' <summary>
+    ''' The action as the box shows it: the part after the prefix, or the whole action when it has none.
+    ''' </summary>
+    Private Function ActionWithoutPrefix(prefix As String) As String
+        Dim pos = InStr(m_form.m_Action, prefix)
+        Return If(pos = 0, m_form.m_Action, Mid(m_form.m_Action, pos + prefix.Length))
+    End Function
 
     'TAB RadioButtons
     Private Sub RadioEMail_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioEMail.CheckedChanged
